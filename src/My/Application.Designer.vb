@@ -1,0 +1,25 @@
+Option Strict On
+Option Explicit On
+
+Namespace My
+
+  'Settings of the Windows Forms application framework:  the program starts with the Options window
+  Partial Friend Class MyApplication
+
+    <Global.System.Diagnostics.DebuggerStepThroughAttribute()> _
+    Public Sub New()
+      MyBase.New(Global.Microsoft.VisualBasic.ApplicationServices.AuthenticationMode.Windows)
+      Me.IsSingleInstance = False
+      Me.EnableVisualStyles = True
+      Me.SaveMySettingsOnExit = True
+      Me.ShutdownStyle = Global.Microsoft.VisualBasic.ApplicationServices.ShutdownMode.AfterMainFormCloses
+    End Sub
+
+    <Global.System.Diagnostics.DebuggerStepThroughAttribute()> _
+    Protected Overrides Sub OnCreateMainForm()
+      Me.MainForm = Global.projPowerSDR_DataTransfer.frmOptions
+    End Sub
+
+  End Class
+
+End Namespace

@@ -1,0 +1,37 @@
+Option Strict On
+Option Explicit On
+
+Namespace My
+
+  'The program's user settings (My.Settings); none are defined yet, but ExitProgram saves them
+  <Global.System.Runtime.CompilerServices.CompilerGeneratedAttribute(), _
+   Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)> _
+  Partial Friend NotInheritable Class MySettings
+    Inherits Global.System.Configuration.ApplicationSettingsBase
+
+    Private Shared defaultInstance As MySettings = _
+      CType(Global.System.Configuration.ApplicationSettingsBase.Synchronized(New MySettings()), MySettings)
+
+    Public Shared ReadOnly Property [Default]() As MySettings
+      Get
+        Return defaultInstance
+      End Get
+    End Property
+
+  End Class
+
+  <Global.Microsoft.VisualBasic.HideModuleNameAttribute(), _
+   Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+   Global.System.Runtime.CompilerServices.CompilerGeneratedAttribute()> _
+  Friend Module MySettingsProperty
+
+    <Global.System.ComponentModel.Design.HelpKeywordAttribute("My.Settings")> _
+    Friend ReadOnly Property Settings() As Global.projPowerSDR_DataTransfer.My.MySettings
+      Get
+        Return Global.projPowerSDR_DataTransfer.My.MySettings.Default
+      End Get
+    End Property
+
+  End Module
+
+End Namespace
