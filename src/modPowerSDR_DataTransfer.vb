@@ -330,7 +330,7 @@ Module modPowerSDR_DataTransfer
 
         Get
             Dim strValue As String = SetupDataParameter("Setup Data Date", "")    'Setup parameter value
-            If UCase(strValue) Like "*ERROR*" Then Return DateTime.FromOADate(0)
+            If strValue = "" Or UCase(strValue) Like "*ERROR*" Then Return DateTime.FromOADate(0)
             Return strValue
         End Get
         Set(ByVal value As DateTime)
@@ -813,10 +813,13 @@ Module modPowerSDR_DataTransfer
         Optional ByRef ErrMsg As String = "") As Boolean
 
         Try
-            If Not GetFileFromInternet(Settings_SetupDataURL, MyName & ".xml", MyDataPath, True, _
+            'The website names the file as the setup data file:  download it elsewhere, then move it into place
+            Dim TempPath As String = System.IO.Path.GetTempPath()
+            If Not GetFileFromInternet(MyURL, MyName & ".xml", TempPath, True, _
                 ErrMsg) Then Throw New ApplicationException(ErrMsg)
+            My.Computer.FileSystem.MoveFile(TempPath & MyName & ".xml", FilePath & FileName, True)
 
-            If Not LoadXMLdata(MyDataPath & MyName & ".xml", ds, TblNames, ErrMsg) Then _
+            If Not LoadXMLdata(FilePath & FileName, ds, TblNames, ErrMsg) Then _
                 Throw New ApplicationException(ErrMsg)
 
             Return True
