@@ -1369,15 +1369,16 @@ Module modPowerSDR_DataTransfer
         ByRef LatestInfo As strucVersionInfo, _
         Optional ByRef ErrMsg As String = "")
 
+        Dim reader As XmlReader = Nothing
+        Dim stream As System.IO.Stream = Nothing
+        Dim objWebClient As New System.Net.WebClient
+
         Try
             If Microsoft.VisualBasic.Right(DataURL, 1) <> "/" Then DataURL &= "/"       'Ensure the URL ends properly
-            Dim reader As XmlReader = Nothing
 
             'Load the latest data
             Dim MyUri As New Uri(DataURL)
             Dim MyVersionUri As New Uri(MyUri, "version.xml")
-            Dim stream As System.IO.Stream
-            Dim objWebClient As New System.Net.WebClient
             stream = objWebClient.OpenRead(MyVersionUri)
 
             Dim settings As New XmlReaderSettings()
@@ -1421,6 +1422,12 @@ Module modPowerSDR_DataTransfer
             ErrMsg = "Error getting version info file from the web site." & vbCrLf & vbCrLf & _
                 "URL = " & DataURL & "version.xml" & vbCrLf & vbCrLf & ex.Message
             LatestInfo.DataOK = False
+
+        Finally
+            'Release the file and the connection also when the file can't be read
+            If reader IsNot Nothing Then reader.Close()
+            If stream IsNot Nothing Then stream.Close()
+            objWebClient.Dispose()
 
         End Try
 
@@ -1527,7 +1534,7 @@ Module modPowerSDR_DataTransfer
                         FormLocation, FormSize)
                     TimeDelay(2, False)
                     Dim strFileName As String = My.Computer.FileSystem.SpecialDirectories.Desktop & "\" & MyName & "Setup.exe"
-                    Shell(strFileName, vbMinimizedFocus)
+                    Shell("""" & strFileName & """", vbMinimizedFocus)     'Quoted:  the Desktop path may hold spaces
                     ExitProgram(False)
                 End If
             End If
