@@ -654,23 +654,23 @@ Module modPowerSDR_DataTransfer
             dt = New DataTable              'Create the table
             dt.TableName = TableName        'Set destination table name
             Dim dcc As DataColumnCollection = dsSource.Tables(TableName).Columns
-            Dim strColumn As DataColumn
-            Dim heyourfields As DataColumn
+            Dim dcNew As DataColumn
+            Dim dcSource As DataColumn
 
             'FOR EACH required field in destination table:  add a column to destination table
-            For Each heyourfields In dcc
+            For Each dcSource In dcc
                 'Add the column
-                strColumn = New DataColumn()
-                strColumn.DataType = heyourfields.DataType
-                strColumn.ColumnName = heyourfields.ColumnName
-                strColumn.Caption = heyourfields.Caption
-                strColumn.ReadOnly = heyourfields.ReadOnly
-                strColumn.Unique = heyourfields.Unique
-                strColumn.DefaultValue = heyourfields.DefaultValue
-                dt.Columns.Add(strColumn)
+                dcNew = New DataColumn()
+                dcNew.DataType = dcSource.DataType
+                dcNew.ColumnName = dcSource.ColumnName
+                dcNew.Caption = dcSource.Caption
+                dcNew.ReadOnly = dcSource.ReadOnly
+                dcNew.Unique = dcSource.Unique
+                dcNew.DefaultValue = dcSource.DefaultValue
+                dt.Columns.Add(dcNew)
 
                 'Destroy the column object
-                strColumn = Nothing
+                dcNew = Nothing
             Next
 
             dsDestination.Tables.Add(dt)    'Add table to destination table
