@@ -766,10 +766,6 @@ Module modPowerSDR_DataTransfer
             If IsDBNull(drSetup(0)("PrimaryKey")) Then Throw New ApplicationException _
                 ("Table '" & strTableName & "' not found in setup data!")
 
-            Dim varKey As Object = drSetup(0)("PrimaryKey")
-            If varKey.length = 0 Then
-            End If
-
             Dim strKeyColumns() As String = Split(drSetup(0)("PrimaryKey"), "|")
 
             ReDim PrimaryKey(strKeyColumns.Length - 1)
