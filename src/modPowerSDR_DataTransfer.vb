@@ -535,7 +535,7 @@ Module modPowerSDR_DataTransfer
                 Return True
             End If
 
-            If IsDBNull(dr(0)("ParameterValue")) Then
+            If IsDBNull(dr(0)(strValueColumn)) Then
                 If IsNothing(strDefault) Then
                     ErrMsg = "Value is null!"
                     Return False
